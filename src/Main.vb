@@ -18,8 +18,7 @@ Public Class Main
     ''' </summary>
     Dim ArgbColor, ArgbColor2 As Double
     ''' <summary>
-    ''' This ListBox is never added to Controls. It serves as the in-memory list of encoded lines,
-    ''' and its BackColor carries the sampled colour.
+    ''' This ListBox is never added to Controls. It serves as the in-memory list of encoded lines.
     ''' </summary>
     Dim lstcolors As New ListBox With {.Name = "Listbox1"}
     Dim retreivecolor As Color
@@ -133,12 +132,12 @@ Public Class Main
                                     stoped = False
                                 End If
                             End If
-                            ' An index past the list end or a progress value past Maximum raises
+                            ' A file with fewer colour lines runs past the list end and raises
                             ' ArgumentOutOfRangeException. It is ignored, so the pixel is drawn
-                            ' with the item still selected.
+                            ' with the last item still selected.
                             Try
                                 ProgressBar1.Value += 1
-                                lstcolors.SelectedIndex = inti
+                                lstcolors.SelectedIndex = inti - 1
 
                             Catch ex As ArgumentOutOfRangeException
 
@@ -201,7 +200,7 @@ Public Class Main
 
     Private Sub ConvertToText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConvertToText.Click
         Dim retreivecolor As Color
-        If PictureBox1.Image IsNot Nothing Then
+        If bmp IsNot Nothing Then
             Sfd = New SaveFileDialog
             With Sfd
                 .Filter = "Supported Files|*.hmp"
@@ -258,7 +257,6 @@ Public Class Main
                                     stoped = False
                                     retreivecolor = Nothing
                                     ProgressBar1.Value = 0
-                                    bmp.Dispose()
                                     X = 0
                                     Y = 0
                                     Exit Sub
@@ -272,13 +270,12 @@ Public Class Main
 
                             End Try
                             retreivecolor = bmp.GetPixel(X, Y)
-                            lstcolors.BackColor = retreivecolor
 
                             Me.Text = "Please wait..."
                             ' Encoding: (ToArgb / 220 + 1) / 2. For example, opaque white (-1)
                             ' gives 0.497727..., and opaque black (-16777216) gives about
                             ' -38129.536.
-                            ArgbColor = ((lstcolors.BackColor.ToArgb / 220) + 1) / 2
+                            ArgbColor = ((retreivecolor.ToArgb / 220) + 1) / 2
                             ' One value per line, appended in X-outer, Y-inner order.
                             System.IO.File.AppendAllText(Sfd.FileName, ArgbColor.ToString & vbNewLine)
                         Next
@@ -298,7 +295,7 @@ Public Class Main
                 End If
             End With
         Else
-            ' With no picture shown, the button opens the load dialog instead.
+            ' With no picture loaded, the button opens the load dialog instead.
             LoadImage_Click(sender, e)
         End If
         ProgressBar1.Value = 0
@@ -337,6 +334,7 @@ Public Class Main
                 ' Images are prepared exactly as in LoadImage_Click.
                 If di.Extension = ".bmp" Or di.Extension = "jpg" Or di.Extension = ".jpg" Or di.Extension = ".gif" Or di.Extension = ".wmf" Then
                     isbusy = True
+                    pic = New PictureBox
                     pic.Image = Image.FromFile(di.FullName)
                     DefaultImageWidth = pic.Image.Width
                     DefaultImageHeight = pic.Image.Height
@@ -409,7 +407,7 @@ Public Class Main
                                 End If
                                 Try
                                     ProgressBar1.Value += 1
-                                    lstcolors.SelectedIndex = inti
+                                    lstcolors.SelectedIndex = inti - 1
                                 Catch ex As ArgumentOutOfRangeException
 
                                 End Try
@@ -458,8 +456,10 @@ Public Class Main
             Next
         Else
             MessageBox.Show("Busy converting. Press stop and drag again")
+            Exit Sub
         End If
-        ' This reset runs after every drop, whether it was converted, skipped or refused.
+        ' This reset runs after every drop that was converted or skipped. A refused drop leaves the
+        ' running conversion's list alone.
         inti = 0
         lstcolors.Items.Clear()
     End Sub
