@@ -16,7 +16,9 @@ Partial Public Class MainTests
         Dim shown = Read(Function() CType(Control("PictureBox1"), PictureBox).Image)
         Assert.AreEqual(New Size(220, 220), shown.Size)
         Click("LoadImage")
-        Press(Dialog(), "Cancel")
+        Dim browse = Dialog()
+        Press(browse, "Cancel")
+        WaitFor(Function() Not browse.Visible)
         Assert.AreSame(shown, Read(Function() CType(Control("PictureBox1"), PictureBox).Image))
         Assert.AreEqual("Width:220", Read(Function() Control("LabelWidth").Text))
     End Sub
