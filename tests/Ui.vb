@@ -69,12 +69,17 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Types a full path into the file dialog that the program opened, then presses Open or Save.
+    ''' Types a full path into the file dialog that the program opened, then presses Open or Save,
+    ''' and OK where Mono asks whether to replace the file. The closed dialog is disposed: each one
+    ''' that Mono keeps slows the program's Application.DoEvents down.
     ''' </summary>
-    Public Sub ChooseFile(path As String)
+    Public Sub ChooseFile(path As String, Optional replace As Boolean = False)
         Dim box = Dialog()
         box.Invoke(Sub() box.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path)
         Press(box, If(box.Text = "Save As", "Save", "Open"))
+        If replace Then Press(Dialog(), "OK")
+        WaitFor(Function() Not box.Visible)
+        Later(Sub() box.Dispose())
     End Sub
 
     Public Sub LoadPicture(path As String)
