@@ -7,6 +7,8 @@ Public Class ExitTests
     Public Sub ExitAsksFirstAndYesEndsTheProgram()
         Using started = Process.Start(New ProcessStartInfo("mono", """" & GetType(HideMyPics.Main).Assembly.Location & """") With {.UseShellExecute = False, .RedirectStandardError = True, .RedirectStandardOutput = True})
             Try
+                ' Points in the windows as Mono lays them out under Xvfb: the Exit button, then No
+                ' or Yes in the message box.
                 XClick("^HideMyPics$", 76, 294)
                 XClick("^HideMyPics - Exit\?$", 150, 51)
                 Assert.IsFalse(started.WaitForExit(2000), "No keeps the program running")

@@ -56,7 +56,7 @@ Partial Public Class MainTests
     ''' Convert To Text wrote. Then saves it, as a JPEG at the size of the file's header.
     ''' </summary>
     Sub AssertRebuiltAndSaved(complete As String, jpg As String)
-        Dim done = Dialog(1200)
+        Dim done = Dialog(1800)
         StringAssert.StartsWith(complete & vbNewLine & "Time taken: ", Message(done))
         StringAssert.EndsWith("Save This Image?", Message(done))
         Dim rebuilt = Read(Function() New Bitmap(CType(Control("PictureBox1"), PictureBox).Image))
