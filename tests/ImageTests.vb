@@ -17,7 +17,7 @@ Partial Public Class MainTests
     Public Sub DroppingAnHmpFileRebuildsIt()
         Drop(Hmp)
         Press(Dialog(), "Yes")
-        WaitFor(Function() Read(Function() CType(Control("ProgressBar1"), ProgressBar).Value > 0))
+        WaitFor(Function() Read(Function() ProgressBar1().Value > 0))
         Drop(Picture("busy.bmp", 400, 300, Color.Green))
         Dim busy = Dialog()
         Assert.AreEqual("Busy converting. Press stop and drag again", Message(busy))
@@ -29,7 +29,7 @@ Partial Public Class MainTests
     Public Sub DroppedPicturesLoadInTurn()
         Assert.IsTrue(Read(Function() Control("PictureBox1").AllowDrop))
         Drop(Picture("first.bmp", 400, 300, Color.Blue), Picture("second.jpg", 300, 300, Color.Lime))
-        WaitFor(Function() Read(Function() CType(CType(Control("PictureBox1"), PictureBox).Image, Bitmap).GetPixel(219, 219).G > 200))
+        WaitFor(Function() Read(Function() CType(PictureBox1().Image, Bitmap).GetPixel(219, 219).G > 200))
         Assert.AreEqual({"Width:220", "Height:220"}, Read(Function() {Control("LabelWidth").Text, Control("LabelHeight").Text}))
     End Sub
 
@@ -40,13 +40,13 @@ Partial Public Class MainTests
         Click("ConvertToImage")
         ChooseFile(path)
         Press(Dialog(), "Yes")
-        WaitFor(Function() Read(Function() CType(Control("ProgressBar1"), ProgressBar).Value > 0))
+        WaitFor(Function() Read(Function() ProgressBar1().Value > 0))
         Click("ButtonStop")
         Dim ask = Dialog()
         Assert.AreEqual("Quit Process?", Message(ask))
         Press(ask, "Yes")
         WaitFor(Function() Read(Function() Control("LoadImage").Enabled AndAlso Control("ConvertToImage").Enabled AndAlso Control("ConvertToText").Enabled AndAlso Not Control("ButtonStop").Enabled))
-        Assert.IsNull(Read(Function() CType(Control("PictureBox1"), PictureBox).Image), "the picture is cleared")
+        Assert.IsNull(Read(Function() PictureBox1().Image), "the picture is cleared")
         Drop(Picture("after-stop.bmp", 400, 300, Color.Blue))
         WaitFor(Function() Read(Function() Control("LabelWidth").Text = "Width:220"))
     End Sub
@@ -59,7 +59,7 @@ Partial Public Class MainTests
         Dim done = Dialog(1800)
         StringAssert.StartsWith(complete & vbNewLine & "Time taken: ", Message(done))
         StringAssert.EndsWith("Save This Image?", Message(done))
-        Dim rebuilt = Read(Function() New Bitmap(CType(Control("PictureBox1"), PictureBox).Image))
+        Dim rebuilt = Read(Function() New Bitmap(PictureBox1().Image))
         Dim wrong = 0
         For X = 0 To 219
             For Y = 0 To 219

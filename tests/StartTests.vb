@@ -18,7 +18,7 @@ Partial Public Class MainTests
     <Test>
     Public Sub StartShowsTheMainWindow()
         Assert.AreEqual("HideMyPics", Read(Function() Program.Text))
-        Assert.IsNotNull(Read(Function() CType(Control("PictureBox1"), PictureBox).Image), "the logo")
+        Assert.IsNotNull(Read(Function() PictureBox1().Image), "the logo")
         Assert.IsNotNull(Read(Function() Program.Icon))
         For Each name In {"LoadImage", "ConvertToImage", "ConvertToText", "ButtonStop", "ButtonCancel", "LinkLabel1", "GetMoreSoftware", "LabelWidth", "LabelHeight", "Labeltime", "ProgressBar1"}
             Assert.IsTrue(Read(Function() Control(name).Visible), name)

@@ -30,6 +30,14 @@ Module Ui
         Return Program.Controls(name)
     End Function
 
+    Public Function PictureBox1() As PictureBox
+        Return Control("PictureBox1")
+    End Function
+
+    Public Function ProgressBar1() As ProgressBar
+        Return Control("ProgressBar1")
+    End Function
+
     Public Sub Click(name As String)
         Later(Sub() CType(Control(name), Button).PerformClick())
     End Sub
