@@ -33,7 +33,8 @@ Partial Public Class MainTests
         Program.BeginInvoke(Sub() Program.Close())
         Dim ask = Dialog()
         Assert.AreEqual("Really Exit?", Message(ask))
-        Press(ask, "Yes")
+        ' Yes ends the program, and its dialogs with it.
+        Answer(ask, "Yes")
         Assert.IsTrue(ProgramThread.Join(10000), "the program ends")
     End Sub
 End Class

@@ -18,7 +18,6 @@ Partial Public Class MainTests
         Click("LoadImage")
         Dim browse = Dialog()
         Press(browse, "Cancel")
-        WaitFor(Function() Not browse.Visible)
         Assert.AreSame(shown, Read(Function() PictureBox1().Image))
         Assert.AreEqual("Width:220", Read(Function() Control("LabelWidth").Text))
     End Sub

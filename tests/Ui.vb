@@ -72,22 +72,34 @@ Module Ui
     End Function
 
     Public Sub Press(box As Form, caption As String)
+        Answer(box, caption)
+        DisposeWhenClosed(box)
+    End Sub
+
+    Public Sub Answer(box As Form, caption As String)
         Answered.Add(box)
         Later(Sub() box.Controls.OfType(Of Button)().First(Function(b) b.Text = caption).PerformClick())
     End Sub
 
     ''' <summary>
+    ''' Mono keeps the dialogs that close, and each one that it keeps slows the program's
+    ''' Application.DoEvents down.
+    ''' </summary>
+    Sub DisposeWhenClosed(box As Form)
+        WaitFor(Function() Not box.Visible)
+        Later(Sub() box.Dispose())
+    End Sub
+
+    ''' <summary>
     ''' Types a full path into the file dialog that the program opened, then presses Open or Save,
-    ''' and OK where Mono asks whether to replace the file. The closed dialog is disposed: each one
-    ''' that Mono keeps slows the program's Application.DoEvents down.
+    ''' and OK where Mono asks whether to replace the file.
     ''' </summary>
     Public Sub ChooseFile(path As String, Optional replace As Boolean = False)
         Dim box = Dialog()
         box.Invoke(Sub() box.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path)
-        Press(box, If(box.Text = "Save As", "Save", "Open"))
+        Answer(box, If(box.Text = "Save As", "Save", "Open"))
         If replace Then Press(Dialog(), "OK")
-        WaitFor(Function() Not box.Visible)
-        Later(Sub() box.Dispose())
+        DisposeWhenClosed(box)
     End Sub
 
     Public Sub LoadPicture(path As String)
