@@ -15,10 +15,12 @@ Partial Public Class MainTests
 
     <Test, Order(3)>
     Public Sub DroppingAnHmpFileRebuildsIt()
+        ' Made first, so that the test does not draw with GDI+ while the program's thread does.
+        Dim busyPicture = Picture("busy.bmp", 400, 300, Color.Green)
         Drop(Hmp)
         Press(Dialog(), "Yes")
         WaitFor(Function() Read(Function() ProgressBar1().Value > 0))
-        Drop(Picture("busy.bmp", 400, 300, Color.Green))
+        Drop(busyPicture)
         Dim busy = Dialog()
         Assert.AreEqual("Busy converting. Press stop and drag again", Message(busy))
         Press(busy, "OK")
