@@ -44,7 +44,7 @@ Module Ui
 
     Public Sub Drop(ParamArray files() As String)
         Dim args As New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Link, DragDropEffects.Link)
-        Later(Sub() GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Control("PictureBox1"), {args}))
+        Later(Sub() GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(PictureBox1(), {args}))
     End Sub
 
     ''' <summary>
