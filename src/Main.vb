@@ -46,9 +46,11 @@ Public Class Main
                 ' Every picture is scaled to 220x220, the grid size both conversions assume. The
                 ' original size is kept above for the .hmp header and for saving.
                 bmp2 = New Bitmap(pic.Image, 220, 220)
+                pic.Image.Dispose()
                 g = Graphics.FromImage(bmp2)
                 g.DrawImage(bmp2, 0, 0, 220, 220)
                 g.Save()
+                g.Dispose()
                 PictureBox1.Image = bmp2
                 ' ConvertToText reads this separate bitmap, not the one shown in PictureBox1.
                 bmp = New Bitmap(PictureBox1.Image)
@@ -176,6 +178,7 @@ Public Class Main
                                 g = Graphics.FromImage(bmp2)
                                 g.DrawImage(bmp2, 0, 0, DefaultImageWidth, DefaultImageHeight)
                                 g.Save()
+                                g.Dispose()
                                 pic = New PictureBox
                                 pic.Image = bmp2
                                 pic.Image.Save(.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
@@ -224,8 +227,9 @@ Public Class Main
                         System.IO.File.AppendAllText(Sfd.FileName, DefaultImageWidth & vbNewLine & DefaultImageHeight & vbNewLine)
                     Catch ex As IO.IOException
                         MessageBox.Show(ex.Message.ToString, "Error")
-                        ' The title shows the message text up to its first period.
-                        Me.Text = ex.Message.ToString.Remove(ex.Message.IndexOf("."), ex.Message.Length - ex.Message.IndexOf("."))
+                        ' The title shows the message text up to its first period, or all of it when
+                        ' it has none.
+                        Me.Text = ex.Message.ToString.Split("."c)(0)
                         ConvertToImage.Enabled = True
                         ProgressBar1.Value = 0
                         System.IO.File.Delete(Sfd.FileName)
@@ -327,28 +331,31 @@ Public Class Main
         ' isbusy stops a drop from starting a second load or conversion while one is running.
         If isbusy = False Then
             ' Each dropped file is handled in turn. A later image replaces an earlier one, and an
-            ' .hmp file runs a full rebuild before the next file.
-            For Each fo In ArrayList.Adapter(CType(e.Data.GetData(DataFormats.FileDrop), System.Collections.IList))
+            ' .hmp file runs a full rebuild before the next file. Dragged data that holds no files
+            ' gives an empty list.
+            For Each fo In ArrayList.Adapter(CType(If(e.Data.GetData(DataFormats.FileDrop), New String() {}), System.Collections.IList))
                 isbusy = False
                 Dim di As FileInfo = New FileInfo(fo)
                 ' Images are prepared exactly as in LoadImage_Click.
-                If di.Extension = ".bmp" Or di.Extension = "jpg" Or di.Extension = ".jpg" Or di.Extension = ".gif" Or di.Extension = ".wmf" Then
+                If di.Extension.ToLowerInvariant = ".bmp" Or di.Extension.ToLowerInvariant = "jpg" Or di.Extension.ToLowerInvariant = ".jpg" Or di.Extension.ToLowerInvariant = ".gif" Or di.Extension.ToLowerInvariant = ".wmf" Then
                     isbusy = True
                     pic = New PictureBox
                     pic.Image = Image.FromFile(di.FullName)
                     DefaultImageWidth = pic.Image.Width
                     DefaultImageHeight = pic.Image.Height
                     bmp2 = New Bitmap(pic.Image, 220, 220)
+                    pic.Image.Dispose()
                     g = Graphics.FromImage(bmp2)
                     g.DrawImage(bmp2, 0, 0, 220, 220)
                     g.Save()
+                    g.Dispose()
                     PictureBox1.Image = bmp2
                     bmp = New Bitmap(PictureBox1.Image)
                     LabelWidth.Text = "Width:" & bmp2.Width.ToString
                     LabelHeight.Text = "Height:" & PictureBox1.Image.Height.ToString
                     isbusy = False
                     fo = String.Empty
-                ElseIf di.Extension = ".hmp" Then
+                ElseIf di.Extension.ToLowerInvariant = ".hmp" Then
                     If MessageBox.Show("Start Converting?", "HideMyPics - Convert?", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                         isbusy = True
                         ConvertToImage.Enabled = False
@@ -437,6 +444,7 @@ Public Class Main
                                     g = Graphics.FromImage(bmp2)
                                     g.DrawImage(bmp2, 0, 0, DefaultImageWidth, DefaultImageHeight)
                                     g.Save()
+                                    g.Dispose()
                                     pic = New PictureBox
                                     pic.Image = bmp2
                                     pic.Image.Save(.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
@@ -469,10 +477,10 @@ Public Class Main
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         sec = sec + 1
-        If sec = 59 Then
+        If sec = 60 Then
             min = min + 1
             sec = 0
-            If min = 59 Then
+            If min = 60 Then
                 hour += 1
                 min = 0
                 If hour = 24 Then

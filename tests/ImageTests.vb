@@ -30,6 +30,8 @@ Partial Public Class MainTests
     <Test>
     Public Sub DroppedPicturesLoadInTurn()
         Assert.IsTrue(Read(Function() PictureBox1().AllowDrop))
+        ' Dragged text holds no files, and nothing is handled.
+        Drop(New DataObject(DataFormats.Text, "not a file"))
         Drop(Picture("first.bmp", 400, 300, Color.Blue), Picture("second.jpg", 300, 300, Color.Lime))
         WaitFor(Function() Read(Function() CType(PictureBox1().Image, Bitmap).GetPixel(219, 219).G > 200))
         Assert.AreEqual({"Width:220", "Height:220"}, Read(Function() {Control("LabelWidth").Text, Control("LabelHeight").Text}))

@@ -43,7 +43,11 @@ Module Ui
     End Sub
 
     Public Sub Drop(ParamArray files() As String)
-        Dim args As New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Link, DragDropEffects.Link)
+        Drop(New DataObject(DataFormats.FileDrop, files))
+    End Sub
+
+    Public Sub Drop(data As DataObject)
+        Dim args As New DragEventArgs(data, 0, 0, 0, DragDropEffects.Link, DragDropEffects.Link)
         Later(Sub() GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(PictureBox1(), {args}))
     End Sub
 
@@ -128,12 +132,12 @@ Module Ui
     Public Function WaitFor(Of T)(found As Func(Of T), Optional seconds As Integer = 30) As T
         Dim deadline = Date.Now.AddSeconds(seconds)
         Do
-            If Errors.Count > 0 Then Assert.Fail("The program threw: " & Errors(0).ToString())
             Dim value As T = Nothing
             Try
                 value = found()
             Catch ex As InvalidOperationException
             End Try
+            If Errors.Count > 0 Then Assert.Fail("The program threw: " & Errors(0).ToString())
             If value IsNot Nothing AndAlso Not value.Equals(False) Then Return value
             If Date.Now > deadline Then Assert.Fail("Timed out after " & seconds & " s")
             Thread.Sleep(100)
