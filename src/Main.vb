@@ -336,8 +336,9 @@ Public Class Main
             For Each fo In ArrayList.Adapter(CType(If(e.Data.GetData(DataFormats.FileDrop), New String() {}), System.Collections.IList))
                 isbusy = False
                 Dim di As FileInfo = New FileInfo(fo)
+                Dim extension As String = di.Extension.ToLowerInvariant
                 ' Images are prepared exactly as in LoadImage_Click.
-                If di.Extension.ToLowerInvariant = ".bmp" Or di.Extension.ToLowerInvariant = "jpg" Or di.Extension.ToLowerInvariant = ".jpg" Or di.Extension.ToLowerInvariant = ".gif" Or di.Extension.ToLowerInvariant = ".wmf" Then
+                If extension = ".bmp" Or extension = "jpg" Or extension = ".jpg" Or extension = ".gif" Or extension = ".wmf" Then
                     isbusy = True
                     pic = New PictureBox
                     pic.Image = Image.FromFile(di.FullName)
@@ -355,7 +356,7 @@ Public Class Main
                     LabelHeight.Text = "Height:" & PictureBox1.Image.Height.ToString
                     isbusy = False
                     fo = String.Empty
-                ElseIf di.Extension.ToLowerInvariant = ".hmp" Then
+                ElseIf extension = ".hmp" Then
                     If MessageBox.Show("Start Converting?", "HideMyPics - Convert?", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                         isbusy = True
                         ConvertToImage.Enabled = False
