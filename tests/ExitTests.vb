@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 6, the Exit button. Exit ends the whole process, so this runs the program as its own
+''' The Exit button. Exit ends the whole process, so this runs the program as its own
 ''' process and clicks its windows with xdotool.
 ''' </summary>
 Public Class ExitTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 4, 5 and 7: Convert to Image, Stop during it, and drag and drop.
+''' Convert to Image, Stop during it, and drag and drop.
 ''' </summary>
 Partial Public Class MainTests
     <Test, Order(2)>

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The program as its users start it. Each test starts it anew and ends it after. Job 1, the start,
-''' and job 6 for closing the window.
+''' The program as its users start it. Each test starts it anew and ends it after: the start, and
+''' closing the window.
 ''' </summary>
 Partial Public Class MainTests
     <SetUp>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 2, 3 and 5: Load Image, Convert To Text, and Stop during Convert To Text.
+''' Load Image, Convert To Text, and Stop during Convert To Text.
 ''' </summary>
 Partial Public Class MainTests
     ''' <summary>
