@@ -226,10 +226,10 @@ Public Class Main
                         ' it.
                         System.IO.File.AppendAllText(Sfd.FileName, DefaultImageWidth & vbNewLine & DefaultImageHeight & vbNewLine)
                     Catch ex As IO.IOException
-                        MessageBox.Show(ex.Message.ToString, "Error")
+                        MessageBox.Show(ex.Message, "Error")
                         ' The title shows the message text up to its first period, or all of it when
                         ' it has none.
-                        Me.Text = ex.Message.ToString.Split("."c)(0)
+                        Me.Text = ex.Message.Split("."c)(0)
                         ConvertToImage.Enabled = True
                         ProgressBar1.Value = 0
                         System.IO.File.Delete(Sfd.FileName)
@@ -333,7 +333,7 @@ Public Class Main
             ' Each dropped file is handled in turn. A later image replaces an earlier one, and an
             ' .hmp file runs a full rebuild before the next file. Dragged data that holds no files
             ' gives an empty list.
-            For Each fo In ArrayList.Adapter(CType(If(e.Data.GetData(DataFormats.FileDrop), New String() {}), System.Collections.IList))
+            For Each fo As String In If(e.Data.GetData(DataFormats.FileDrop), New String() {})
                 isbusy = False
                 Dim di As FileInfo = New FileInfo(fo)
                 Dim extension As String = di.Extension.ToLowerInvariant
