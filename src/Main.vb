@@ -22,8 +22,8 @@ Public Class Main
     ''' </summary>
     Dim lstcolors As New ListBox With {.Name = "Listbox1"}
     Dim retreivecolor As Color
-    Dim inti As Integer
-    Dim icount As Integer
+    Dim pixelNumber As Integer
+    Dim lineNumber As Integer
     Dim min, sec, hour As Integer
     Dim isbusy As Boolean = False
 
@@ -69,27 +69,27 @@ Public Class Main
                     isbusy = True
                     ConvertToImage.Enabled = False
                     lstcolors.Items.Clear()
-                    inti = 0
-                    icount = 0
+                    pixelNumber = 0
+                    lineNumber = 0
                     LoadImage.Enabled = False
                     ButtonStop.Enabled = True
                     ConvertToText.Enabled = False
                     PictureBox1.Image = Nothing
                     pic = Nothing
                     Timer1.Enabled = True
-                    Dim Ar() As String = System.IO.File.ReadAllLines(ofd.FileName)
-                    For Each i As String In Ar
-                        icount = icount + 1
-                        If icount < 3 Then
-                            If icount = 1 Then
-                                DefaultImageWidth = i
+                    Dim lines() As String = System.IO.File.ReadAllLines(ofd.FileName)
+                    For Each line As String In lines
+                        lineNumber = lineNumber + 1
+                        If lineNumber < 3 Then
+                            If lineNumber = 1 Then
+                                DefaultImageWidth = line
                             Else
-                                DefaultImageHeight = i
+                                DefaultImageHeight = line
                             End If
                             LabelWidth.Text = "Width: " & DefaultImageWidth
                             LabelHeight.Text = "Height: " & DefaultImageHeight
                         Else
-                            lstcolors.Items.Add(i)
+                            lstcolors.Items.Add(line)
                         End If
                         ProgressBar1.Minimum = 0
                         ' After the last line this equals the number of colour lines, which is
@@ -106,7 +106,7 @@ Public Class Main
                             ' DoEvents lets Stop, Exit and timer ticks run during the loop. The
                             ' flags they set are checked right after.
                             Application.DoEvents()
-                            inti = inti + 1
+                            pixelNumber = pixelNumber + 1
                             If clicked = True Then
                                 If MessageBox.Show("Really Exit?", "HideMyPics - Exit?", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                                     End
@@ -124,7 +124,7 @@ Public Class Main
                                     Timer1.Enabled = False
                                     ' The timer counters are zeroed so the next run's elapsed time
                                     ' starts from nothing.
-                                    X = 0 : Y = 0 : min = 0 : sec = 0 : hour = 0 : inti = 0
+                                    X = 0 : Y = 0 : min = 0 : sec = 0 : hour = 0 : pixelNumber = 0
                                     isbusy = False
                                     ProgressBar1.Value = 0
                                     lstcolors.Items.Clear()
@@ -139,7 +139,7 @@ Public Class Main
                             ' with the last item still selected.
                             Try
                                 ProgressBar1.Value += 1
-                                lstcolors.SelectedIndex = inti - 1
+                                lstcolors.SelectedIndex = pixelNumber - 1
 
                             Catch ex As ArgumentOutOfRangeException
 
@@ -191,13 +191,13 @@ Public Class Main
                     ButtonStop.Enabled = False
                     LoadImage.Enabled = True
                     ConvertToText.Enabled = True
-                    inti = 0
+                    pixelNumber = 0
                     lstcolors.Items.Clear()
                 End If
             End If
         End With
         ' This reset runs on every way out, including a cancelled dialog.
-        inti = 0
+        pixelNumber = 0
         lstcolors.Items.Clear()
     End Sub
 
@@ -367,20 +367,20 @@ Public Class Main
                         pic = Nothing
                         Timer1.Enabled = True
                         bmp = New Bitmap(220, 220)
-                        icount = 0
-                        Dim Ar() As String = System.IO.File.ReadAllLines(di.FullName)
-                        For Each i As String In Ar
-                            icount = icount + 1
-                            If icount < 3 Then
-                                If icount = 1 Then
-                                    DefaultImageWidth = i
+                        lineNumber = 0
+                        Dim lines() As String = System.IO.File.ReadAllLines(di.FullName)
+                        For Each line As String In lines
+                            lineNumber = lineNumber + 1
+                            If lineNumber < 3 Then
+                                If lineNumber = 1 Then
+                                    DefaultImageWidth = line
                                 Else
-                                    DefaultImageHeight = i
+                                    DefaultImageHeight = line
                                 End If
                                 LabelWidth.Text = "Width: " & DefaultImageWidth
                                 LabelHeight.Text = "Height: " & DefaultImageHeight
                             Else
-                                lstcolors.Items.Add(i)
+                                lstcolors.Items.Add(line)
                             End If
                             ProgressBar1.Minimum = 0
                             ProgressBar1.Maximum = lstcolors.Items.Count
@@ -389,7 +389,7 @@ Public Class Main
                         For X As Integer = 0 To 219
                             For Y As Integer = 0 To 219
                                 Application.DoEvents()
-                                inti = inti + 1
+                                pixelNumber = pixelNumber + 1
                                 If clicked = True Then
                                     If MessageBox.Show("Really Exit?", "HideMyPics", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                                         End
@@ -403,7 +403,7 @@ Public Class Main
                                         ConvertToText.Enabled = True
                                         stoped = False
                                         Timer1.Enabled = False
-                                        X = 0 : Y = 0 : inti = 0
+                                        X = 0 : Y = 0 : pixelNumber = 0
                                         ProgressBar1.Value = 0
                                         lstcolors.Items.Clear()
                                         isbusy = False
@@ -415,7 +415,7 @@ Public Class Main
                                 End If
                                 Try
                                     ProgressBar1.Value += 1
-                                    lstcolors.SelectedIndex = inti - 1
+                                    lstcolors.SelectedIndex = pixelNumber - 1
                                 Catch ex As ArgumentOutOfRangeException
 
                                 End Try
@@ -469,7 +469,7 @@ Public Class Main
         End If
         ' This reset runs after every drop that was converted or skipped. A refused drop leaves the
         ' running conversion's list alone.
-        inti = 0
+        pixelNumber = 0
         lstcolors.Items.Clear()
     End Sub
 
