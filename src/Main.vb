@@ -333,15 +333,15 @@ Public Class Main
             ' Each dropped file is handled in turn. A later image replaces an earlier one, and an
             ' .hmp file runs a full rebuild before the next file. Dragged data that holds no files
             ' gives an empty list.
-            For Each fo As String In If(e.Data.GetData(DataFormats.FileDrop), New String() {})
+            For Each droppedPath As String In If(e.Data.GetData(DataFormats.FileDrop), New String() {})
                 isbusy = False
-                Dim di As FileInfo = New FileInfo(fo)
-                Dim extension As String = di.Extension.ToLowerInvariant
+                Dim droppedFile As FileInfo = New FileInfo(droppedPath)
+                Dim extension As String = droppedFile.Extension.ToLowerInvariant
                 ' Images are prepared exactly as in LoadImage_Click.
                 If extension = ".bmp" Or extension = "jpg" Or extension = ".jpg" Or extension = ".gif" Or extension = ".wmf" Then
                     isbusy = True
                     pic = New PictureBox
-                    pic.Image = Image.FromFile(di.FullName)
+                    pic.Image = Image.FromFile(droppedFile.FullName)
                     DefaultImageWidth = pic.Image.Width
                     DefaultImageHeight = pic.Image.Height
                     bmp2 = New Bitmap(pic.Image, 220, 220)
@@ -355,7 +355,7 @@ Public Class Main
                     LabelWidth.Text = "Width:" & bmp2.Width.ToString
                     LabelHeight.Text = "Height:" & PictureBox1.Image.Height.ToString
                     isbusy = False
-                    fo = String.Empty
+                    droppedPath = String.Empty
                 ElseIf extension = ".hmp" Then
                     If MessageBox.Show("Start Converting?", "HideMyPics - Convert?", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                         isbusy = True
@@ -368,7 +368,7 @@ Public Class Main
                         Timer1.Enabled = True
                         bmp = New Bitmap(220, 220)
                         lineNumber = 0
-                        Dim lines() As String = System.IO.File.ReadAllLines(di.FullName)
+                        Dim lines() As String = System.IO.File.ReadAllLines(droppedFile.FullName)
                         For Each line As String In lines
                             lineNumber = lineNumber + 1
                             If lineNumber < 3 Then
@@ -458,7 +458,7 @@ Public Class Main
                         ButtonStop.Enabled = False
                         LoadImage.Enabled = True
                         ConvertToText.Enabled = True
-                        fo = String.Empty
+                        droppedPath = String.Empty
                     End If
                 End If
 
