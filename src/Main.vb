@@ -13,10 +13,10 @@ Public Class Main
     Dim startedconvertingtotext As Boolean
     Dim Sfd As SaveFileDialog
     ''' <summary>
-    ''' ArgbColor holds a colour in its encoded text form, and ArgbColor2 holds it decoded back to a
-    ''' ToArgb value.
+    ''' EncodedColor holds a colour in its encoded text form, and DecodedColor holds it decoded back
+    ''' to a ToArgb value.
     ''' </summary>
-    Dim ArgbColor, ArgbColor2 As Double
+    Dim EncodedColor, DecodedColor As Double
     ''' <summary>
     ''' This ListBox is never added to Controls. It serves as the in-memory list of encoded lines.
     ''' </summary>
@@ -148,8 +148,8 @@ Public Class Main
                             ' This reverses the encoding (v * 2 - 1) * 220. For example,
                             ' 0.497727... gives -1, which is opaque white. Color.FromArgb takes an
                             ' Integer, so the Double is rounded on the way in.
-                            ArgbColor2 = (CType(lstcolors.SelectedItem, Double) * 2 - 1) * 220
-                            retreivecolor = Color.FromArgb(ArgbColor2)
+                            DecodedColor = (CType(lstcolors.SelectedItem, Double) * 2 - 1) * 220
+                            retreivecolor = Color.FromArgb(DecodedColor)
                             bmp.SetPixel(X, Y, retreivecolor)
                             PictureBox1.Image = bmp
                         Next
@@ -158,7 +158,7 @@ Public Class Main
                     Timer1.Enabled = False
                     sec = 0
                     min = 0
-                    ArgbColor = 0
+                    EncodedColor = 0
                     ' PictureBox1 still holds the rebuilt bitmap, and the save below reads it from
                     ' there.
                     bmp = Nothing
@@ -279,9 +279,9 @@ Public Class Main
                             ' Encoding: (ToArgb / 220 + 1) / 2. For example, opaque white (-1)
                             ' gives 0.497727..., and opaque black (-16777216) gives about
                             ' -38129.536.
-                            ArgbColor = ((retreivecolor.ToArgb / 220) + 1) / 2
+                            EncodedColor = ((retreivecolor.ToArgb / 220) + 1) / 2
                             ' One value per line, appended in X-outer, Y-inner order.
-                            System.IO.File.AppendAllText(Sfd.FileName, ArgbColor.ToString & vbNewLine)
+                            System.IO.File.AppendAllText(Sfd.FileName, EncodedColor.ToString & vbNewLine)
                         Next
                     Next
                     Timer1.Enabled = False
@@ -422,8 +422,8 @@ Public Class Main
                                 Me.Text = "Please wait..."
                                 ' Decoding is the same as in ConvertToImage_Click: (v * 2 - 1) *
                                 ' 220.
-                                ArgbColor2 = (CType(lstcolors.SelectedItem, Double) * 2 - 1) * 220
-                                retreivecolor = Color.FromArgb(ArgbColor2)
+                                DecodedColor = (CType(lstcolors.SelectedItem, Double) * 2 - 1) * 220
+                                retreivecolor = Color.FromArgb(DecodedColor)
                                 bmp.SetPixel(X, Y, retreivecolor)
                                 PictureBox1.Image = bmp
                             Next
