@@ -8,7 +8,7 @@ Public Class Main
     Dim pic As New PictureBox
     Dim DefaultImageWidth As Integer
     Dim DefaultImageHeight As Integer
-    Dim clicked As Boolean = False
+    Dim exiting As Boolean = False
     Dim stoped As Boolean = False
     Dim startedconvertingtotext As Boolean
     Dim Sfd As SaveFileDialog
@@ -107,7 +107,7 @@ Public Class Main
                             ' flags they set are checked right after.
                             Application.DoEvents()
                             pixelNumber = pixelNumber + 1
-                            If clicked = True Then
+                            If exiting = True Then
                                 If MessageBox.Show("Really Exit?", "HideMyPics - Exit?", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                                     End
                                 End If
@@ -247,7 +247,7 @@ Public Class Main
                             Application.DoEvents()
                             ' End stops the process at once, and the partly written .hmp file
                             ' stays on disk.
-                            If clicked = True Then
+                            If exiting = True Then
                                 End
                             End If
                             If stoped = True Then
@@ -314,7 +314,7 @@ Public Class Main
     Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
         ' End stops the process at once, even in the middle of a conversion.
         If MessageBox.Show("Really Exit?", "HideMyPics - Exit?", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-            clicked = True
+            exiting = True
             End
         End If
     End Sub
@@ -390,7 +390,7 @@ Public Class Main
                             For Y As Integer = 0 To 219
                                 Application.DoEvents()
                                 pixelNumber = pixelNumber + 1
-                                If clicked = True Then
+                                If exiting = True Then
                                     If MessageBox.Show("Really Exit?", "HideMyPics", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                                         End
                                     End If
@@ -493,12 +493,12 @@ Public Class Main
     End Sub
 
     ''' <summary>
-    ''' On Yes the form closes, and a running loop sees clicked on its next pixel. On No the close
+    ''' On Yes the form closes, and a running loop sees exiting on its next pixel. On No the close
     ''' is cancelled.
     ''' </summary>
     Private Sub Main_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If MessageBox.Show("Really Exit?", "HideMyPics - Exit?", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-            clicked = True
+            exiting = True
         Else
             e.Cancel = True
         End If
