@@ -19,7 +19,8 @@ Partial Public Class MainTests
         Dim busyPicture = Picture("busy.bmp", 400, 300, Color.Green)
         Drop(Hmp)
         Press(Dialog(), "Yes")
-        WaitFor(Function() Read(Function() ProgressBar1().Value > 0))
+        ' Loading the file's 48400 lines takes about 30 s here before the first pixel.
+        WaitFor(Function() Read(Function() ProgressBar1().Value > 0), 300)
         Drop(busyPicture)
         Dim busy = Dialog()
         Assert.AreEqual("Busy converting. Press stop and drag again", Message(busy))
